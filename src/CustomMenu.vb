@@ -23,6 +23,7 @@ Public Class CustomMenu
         ' ファイルメニュー定義
         With MyBase.MenuItems.Add("ファイル(&F)", AddressOf Me.Menu_Click)
             Dim mi As MenuItem
+            AddHandler .Popup, AddressOf Menu_Click
             ' 新規作成
             mi = .MenuItems.Add("新規作成(&N)", New EventHandler(AddressOf Menu_Click))
             mi.Shortcut = Shortcut.CtrlN
@@ -45,6 +46,7 @@ Public Class CustomMenu
         ' 編集メニュー定義
         With MyBase.MenuItems.Add("編集(&E)", New EventHandler(AddressOf Menu_Click))
             Dim mi As MenuItem
+            AddHandler .Popup, AddressOf Menu_Click
             ' 切り取り
             mi = .MenuItems.Add("切り取り(&T)", New EventHandler(AddressOf Menu_Click))
             mi.Shortcut = Shortcut.CtrlX
