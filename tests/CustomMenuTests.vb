@@ -41,7 +41,7 @@ Public Class CustomMenuTests
     End Sub
 
     ' Clicks the menu, then each of its items but the separators; names() gives the event each must raise.
-    Private Sub AssertEachItemRaisesItsOwnEvent(top As MenuItem, names As String())
+    Private Sub AssertEachItemRaisesItsOwnEvent(ByVal top As MenuItem, ByVal names As String())
         Dim items = {top}.Concat(top.MenuItems.Cast(Of MenuItem)().Where(Function(item) item.Text <> "-")).ToArray()
         For i = 0 To items.Length - 1
             raised.Clear()
